@@ -206,7 +206,6 @@ Partial Public Class MainForm
         ''Fontsを設定
         Dim seqFont As New Font(fastaFontface, fastaFontsize)
         tbxSeq.Font = seqFont
-        seqFont.Dispose()
 
         RemoveRegister()
 
@@ -475,14 +474,14 @@ Partial Public Class MainForm
         Dim pattern As String = ".bsj$"
         ' Example: C:\Jobs\bsj\sample.bsj gives sample.
         Dim filename As String = Regex.Replace(strFilename, pattern, "")
-        Return filename.Substring(filename.LastIndexOf("\") + 1)
+        Return filename.Substring(filename.LastIndexOfAny(New Char() {"\"c, "/"c}) + 1)
     End Function
 
     Private Sub SetRootDirectory()
         ' Goes two folders up from the bsj file. Example: C:\Jobs\bsj\a.bsj gives C:\Jobs. A path
-        ' with fewer than two backslashes makes Substring throw.
-        Dim rd As String = strFilename.Substring(0, strFilename.LastIndexOf("\"))
-        rootDirectory = rd.Substring(0, rd.LastIndexOf("\"))
+        ' with fewer than two separators ("\" or "/") makes Substring throw.
+        Dim rd As String = strFilename.Substring(0, strFilename.LastIndexOfAny(New Char() {"\"c, "/"c}))
+        rootDirectory = rd.Substring(0, rd.LastIndexOfAny(New Char() {"\"c, "/"c}))
     End Sub
 
     Private Function OpenJob() As Boolean
@@ -840,8 +839,145 @@ Partial Public Class MainForm
         SubmitOneJob(1)
     End Sub
 
-    Private Sub mnuJobSubmit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuJobSubmit.Click
+    Private Sub mnuJobSubmit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuJobSubmit.Click, btnSubmit_NCBI.Click
         SubmitOneJob(0)
+    End Sub
+
+    Private Sub btnCancel_NCBI_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel_NCBI.Click, mnuJobCancel.Click
+        ' The results saved so far stay, so the search can be restarted after them.
+        searchThread.Abort()
+        searchThread.Join()
+        UpdateStatusBar(2, 2, 0)
+    End Sub
+
+    ''' <summary>
+    ''' mode 0 searches every query afresh; mode 1 resumes after the last query with a result.
+    ''' The job is saved first: the results go into its folder, and SubmitTask rewrites the status
+    ''' line of its bsj file when the run ends.
+    ''' </summary>
+    Private Sub SubmitOneJob(ByVal mode As Integer)
+        If jobCompleted Then
+            If MsgBox(research_text, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, program_name) <> MsgBoxResult.Yes Then Exit Sub
+        ElseIf mode = 0 And btnRestart_NCBI.Enabled Then
+            If MsgBox(interrupt_text, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, program_name) <> MsgBoxResult.Yes Then Exit Sub
+        End If
+        SaveJob()
+        If jobname = "" Or EverChanged Then Exit Sub
+
+        ' Field names of the BLAST URL API; SubmitJob appends QUERY= after the last "&".
+        Dim post As New System.Text.StringBuilder("CMD=Put&PROGRAM=" & program)
+        post.Append("&DATABASE=" & System.Web.HttpUtility.UrlEncode(CStr(cbDbname_NCBI.SelectedItem)))
+        If cbGeneticCode.Visible Then post.Append("&GENETIC_CODE=" & Regex.Match(CStr(cbGeneticCode.SelectedItem), "\((\d+)\)").Groups(1).Value)
+        If subfrom <> 0 Then post.Append("&QUERY_FROM=" & subfrom)
+        If subto <> 0 Then post.Append("&QUERY_TO=" & subto)
+        If limit <> "" And limit <> default_limit Then post.Append("&ENTREZ_QUERY=" & System.Web.HttpUtility.UrlEncode(limit))
+        post.Append("&FILTER=" & If(filter = 1, "L", "F"))
+        post.Append("&EXPECT=" & expect.ToString(System.Globalization.CultureInfo.InvariantCulture))
+        post.Append("&WORD_SIZE=" & wordsize)
+        If dbtype = 1 And matrix <> "" Then post.Append("&MATRIX_NAME=" & matrix)
+        ' "Existence: 11 Extension: 1" is sent as "11 1".
+        If dbtype = 1 And gapcosts <> "" Then post.Append("&GAPCOSTS=" & System.Web.HttpUtility.UrlEncode(Regex.Replace(gapcosts, "\D+", " ").Trim()))
+        If addoption <> "" Then post.Append("&OTHER_ADVANCED=" & System.Web.HttpUtility.UrlEncode(addoption))
+        post.Append("&")
+
+        TabControl1.TabPages.Remove(tpResults)
+        jobCompleted = False
+        sbSubmitted.Text = ""
+        sbError.Text = ""
+        Task.restart = (mode = 1)
+        Task.maxQueue = maxQueue
+        Task.seq = tbxSeq.Text
+        Task.sbPostData = post
+        Task.jobdir = bsjdirDirectory & jobname
+        Task.bsjfile = strFilename
+        Task.ridext = ridext
+        Task.outputext = outputext
+        Task.xmlext = xmlext
+        Task.jobdir_rid = jobdir_rid
+        Task.jobdir_output = jobdir_output
+        Task.jobdir_xml = jobdir_xml
+        Task.status = statusCompleted
+        searchThread = New Thread(AddressOf Task.SubmitJob)
+        searchThread.IsBackground = True
+        searchThread.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Number of queries, split as SubmitTask.GetDescLine splits them: each "&gt;" line starts
+    ''' one, and so does a first line that is not a "&gt;" line.
+    ''' </summary>
+    Private Function CountFasta() As Integer
+        Dim count As Integer = 0
+        Dim sr As New StringReader(tbxSeq.Text)
+        Dim line As String = sr.ReadLine()
+        If line IsNot Nothing AndAlso Not line.StartsWith(">") Then count = 1
+        Do Until line Is Nothing
+            If line.StartsWith(">") Then count += 1
+            line = sr.ReadLine()
+        Loop
+        sr.Close()
+        Return count
+    End Function
+
+    ''' <summary>
+    ''' Results are numbered from 0 in the job's OUTPUT folder, so the first missing number is
+    ''' their count.
+    ''' </summary>
+    Private Function CountOutput() As Integer
+        Dim n As Integer = 0
+        Do While File.Exists(bsjdirDirectory & jobname & "\" & jobdir_output & "\" & n & outputext)
+            n += 1
+        Loop
+        Return n
+    End Function
+
+    ''' <summary>
+    ''' Each query, split at its "&gt;" line, is DNA when every letter is in not_dna's set, and
+    ''' protein when it holds a letter that only not_protein's set has. Letters in neither set
+    ''' are ignored by BLAST and only reported.
+    ''' </summary>
+    Private Sub ValidateFasta()
+        Dim numDna As Integer = 0
+        Dim numProtein As Integer = 0
+        Dim invalid As Boolean = False
+        Dim body As String
+
+        For Each query As String In Regex.Split(tbxSeq.Text, "^>.*$", RegexOptions.Multiline)
+            body = Regex.Replace(query.ToUpper(), "\s", "")
+            If body = "" Then Continue For
+            If Not Regex.IsMatch(body, not_dna) Then
+                numDna += 1
+            ElseIf Regex.IsMatch(Regex.Replace(body, not_protein, ""), not_dna) Then
+                numProtein += 1
+                If Regex.IsMatch(body, not_protein) Then invalid = True
+            Else
+                numDna += 1
+                invalid = True
+            End If
+        Next
+
+        If numDna > 0 And numProtein > 0 Then
+            FastaType = FastaTypeEnum.mixed
+            ErrorProvider1.SetError(tbxSeq, errFastamixed)
+            Exit Sub
+        End If
+        Dim isDna As Boolean = (numProtein = 0)
+        If invalid Then
+            FastaType = FastaTypeEnum.invalidchar
+            ErrorProvider1.SetError(tbxSeq, errFastainvalid)
+        Else
+            FastaType = If(isDna, FastaTypeEnum.dna, FastaTypeEnum.protein)
+            ErrorProvider1.SetError(tbxSeq, "")
+        End If
+
+        ' Only the programs that take this kind of query stay on.
+        radBlastn_NCBI.Enabled = isDna
+        radBlastx_NCBI.Enabled = isDna
+        radTblastx_NCBI.Enabled = isDna
+        radBlastp_NCBI.Enabled = Not isDna
+        radTblastn_NCBI.Enabled = Not isDna
+        If isDna And (radBlastp_NCBI.Checked Or radTblastn_NCBI.Checked) Then radBlastn_NCBI.Checked = True
+        If Not isDna And (radBlastn_NCBI.Checked Or radBlastx_NCBI.Checked Or radTblastx_NCBI.Checked) Then radBlastp_NCBI.Checked = True
     End Sub
 
 #End Region

@@ -825,7 +825,7 @@ Partial Public Class MainForm
 
 #Region "Printing"
     ' event for print document
-    Private WithEvents docToPrint As System.Drawing.Printing.PrintDocument
+    Private WithEvents docToPrint As New System.Drawing.Printing.PrintDocument
 
     ' print preview
     Private Sub mnuFilePreview_Click( _

@@ -6,8 +6,6 @@ Imports System.Text
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Private Const license_registry As String = "Software\Example Labs\BlastStation\License"
-
 
     ''' <summary>
     ''' Counters are reset for every print job, so a preview followed by a print both start at page
@@ -689,6 +687,12 @@ Partial Public Class MainForm
     Private Sub mnuHelpContents_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpContents.Click
 
         Help.ShowHelp(Me, "BlastStationHelp.chm")
+
+    End Sub
+
+    Private Sub mnuHelpSupport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpSupport.Click
+
+        System.Diagnostics.Process.Start(SupportJ)
 
     End Sub
 

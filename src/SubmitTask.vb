@@ -211,8 +211,9 @@ Public Class SubmitTask : Inherits Control
                 Exit Sub
             End If
 
-            ' A failed submission is not queued. The server's reply is saved as the HTML output
-            ' instead, and UpdateSB(3, ...) reports the errors counted before this one.
+            ' For a failed submission the server's reply is saved as the HTML output, and
+            ' UpdateSB(3, ...) reports the errors counted before this one. It is still queued, as
+            ' "ERROR", so that every later result keeps its query's number; GetResults skips it.
             If RID = errString Then
                 If WriteErrOutput(index, reply) = False Then
                     RaiseEvent UpdateSB(2, 2, 0)
@@ -220,12 +221,11 @@ Public Class SubmitTask : Inherits Control
                 End If
                 RaiseEvent UpdateSB(3, num, querySeq.Length)
                 num += 1
-            Else
-                querynum += 1
-                ' Every RID is followed by a space, so the queue is first-in first-out and its
-                ' head is the text before the first space.
-                queue = queue & RID & " "
             End If
+            querynum += 1
+            ' Every RID is followed by a space, so the queue is first-in first-out and its
+            ' head is the text before the first space.
+            queue = queue & RID & " "
 
             ' After this report, once maxQueue jobs are waiting, the oldest one is fetched and
             ' blocks until done before the next query is sent.
@@ -378,6 +378,9 @@ Public Class SubmitTask : Inherits Control
         Dim str As String
         Dim status As String = "WAITING"
         Dim m As Match
+
+        ' A refused query has its reply saved already and nothing to fetch.
+        If RID = errString Then Return True
 
         ' Polls the HTML form until READY, sleeping ThreadSleepTime between polls. A "retry" from
         ' Probe repeats at once without sleeping, and Nothing means the user gave up.
