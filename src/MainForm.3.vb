@@ -88,6 +88,7 @@ Partial Public Class MainForm
             End If
             col.MappingName = alignTable.Columns(i).ColumnName
             col.HeaderText = alignTable.Columns(i).ColumnName
+            col.NullText = ""
             style.GridColumnStyles.Add(col)
         Next
 

@@ -91,10 +91,11 @@ Public Class OptionForm_NCBI
             Me.cbWordsize.Items.AddRange(protein_wordsize)
             Me.cbWordsize.SelectedItem = CType(CType(Me.Owner, MainForm).wordsize, String)
             Me.Panel1.Show()
-            gapcosts = CType(Me.Owner, MainForm).gapcosts
-            ' Setting SelectedItem raises SelectedIndexChanged only when the selection changes,
-            ' and that handler rebuilds cbGap.
+            ' Selecting the matrix rebuilds cbGap at its default through SelectedIndexChanged;
+            ' the job's own gap cost is then selected in it.
             Me.cbMatrix.SelectedItem = CType(Me.Owner, MainForm).matrix
+            gapcosts = CType(Me.Owner, MainForm).gapcosts
+            Update_cbGap()
         End If
     End Sub
 
