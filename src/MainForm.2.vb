@@ -53,6 +53,9 @@ Partial Public Class MainForm
 
         '	InitializeComponent() の後に初期化を追加してください。
         InitializeComponent()
+        ' Mono measures the form's font wider than the designer's 5 x 13 base, so autoscaling would
+        ' enlarge the bounds restored below at every start; the designer's layout is kept as is.
+        Me.AutoScale = False
 
 
         'Add any initialization after the InitializeComponent() call

@@ -119,8 +119,7 @@ Partial Public Class MainForm
     End Function
 
     Private Sub Viewhtml()
-        Dim html As String = bsjdirDirectory & jobname & "\" & jobdir_output & "\" & (trackbarBegin + TrackBar1.Value - 1) & outputext
-        System.Diagnostics.Process.Start(html.Replace("\"c, System.IO.Path.DirectorySeparatorChar))
+        System.Diagnostics.Process.Start(bsjdirDirectory & jobname & "\" & jobdir_output & "\" & (trackbarBegin + TrackBar1.Value - 1) & outputext)
     End Sub
 
     Private Sub mnuJobView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuJobView.Click

@@ -52,6 +52,8 @@ Module BlastService
             Dim stream As NetworkStream = client.GetStream()
             Dim head As String = ReadHead(stream)
             Dim lines() As String = head.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+            ' A connection that sends nothing (a readiness check) gets nothing.
+            If lines.Length = 0 Then Exit Sub
             Dim target As String = lines(0).Split(" "c)(1)
             Dim length As Integer = 0
             For Each line As String In lines
