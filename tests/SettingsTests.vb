@@ -34,7 +34,8 @@ Public Class SettingsTests
                    Assert.Equal(700, CInt(key.GetValue("MainFormW")))
                    Assert.Equal(0, CInt(key.GetValue("MainFormMax")))
 
-                   Dim g As New BlastStation.MainForm()
+                   ' Shown, as the next start shows it: the restored bounds stay as they were.
+                   Dim g As BlastStation.MainForm = Jobs.Open()
                    Assert.Equal(New Drawing.Point(30, 40), g.Location)
                    Assert.Equal(New Drawing.Size(700, 560), g.Size)
                    Assert.Equal(11, g.graphFontsize)
