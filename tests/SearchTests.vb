@@ -110,9 +110,11 @@ Public Class SearchTests
         Ui.Run(Sub()
                    Dim f As BlastStation.MainForm = Jobs.Open()
                    f.tbxSeq.Text = ">bad" & vbLf & "1234" & vbLf & first
-                   Ui.Answer(Ui.FileName(Path.Combine(Ui.JobsDir, "bsj", "refused.bsj")), Ui.Reply(DialogResult.No))
+                   Ui.Answer(Ui.FileName(Path.Combine(Ui.JobsDir, "bsj", "refused.bsj")), Ui.Reply(DialogResult.Yes))
                    f.mnuJobSubmit.PerformClick()
-                   Assert.True(Ui.Pump(Function() Finished(f), 120))
+                   Assert.True(Ui.Pump(Function() f.TabControl1.SelectedTab Is f.tpResults, 120))
+                   ' The refused query is shown first, with no hits.
+                   Assert.Equal(0, CType(f.DataGrid1.DataSource, DataTable).Rows.Count)
                    Assert.Equal("ERROR", File.ReadAllText(JobFile("refused", "RID", "0.rid")).Trim())
                    Assert.True(File.Exists(JobFile("refused", "OUTPUT", "0.html")))
                    Assert.False(File.Exists(JobFile("refused", "XML", "0.xml")))
