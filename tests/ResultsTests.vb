@@ -1,5 +1,3 @@
-Imports System.Drawing.Printing
-
 Public Class ResultsTests
 
     Private Shared Function OpenResults(ByVal name As String, ByVal queries As Integer, ByVal results As Integer) As BlastStation.MainForm

@@ -3,17 +3,6 @@
 ' the program stay as they are. Searches are run for real by BLAST+ (blastn, blastp, blastx,
 ' tblastn, tblastx) against two small databases that makeblastdb builds at start from nt.fasta
 ' and prot.fasta. ENTREZ_QUERY and OTHER_ADVANCED are accepted and ignored.
-Imports System.Collections.Generic
-Imports System.Diagnostics
-Imports System.Globalization
-Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Text
-Imports System.Text.RegularExpressions
-Imports System.Threading
-Imports System.Web
-
 Module BlastService
 
     Private Class Search
