@@ -11,7 +11,7 @@ Public Class ExpiredForm
     End Sub
 
     Private Sub btnBuy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBuy.Click
-        System.Diagnostics.Process.Start("http://www.vendor.example/ja/purchase.html")
+        OpenTarget("http://www.vendor.example/ja/purchase.html")
     End Sub
 
 End Class

@@ -119,7 +119,7 @@ Partial Public Class MainForm
     End Function
 
     Private Sub Viewhtml()
-        System.Diagnostics.Process.Start(bsjdirDirectory & jobname & "\" & jobdir_output & "\" & (trackbarBegin + TrackBar1.Value - 1) & outputext)
+        OpenTarget(bsjdirDirectory & jobname & "\" & jobdir_output & "\" & (trackbarBegin + TrackBar1.Value - 1) & outputext)
     End Sub
 
     Private Sub mnuJobView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuJobView.Click

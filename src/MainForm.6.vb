@@ -308,6 +308,7 @@ Partial Public Class MainForm
         If EverChanged = True And tbxSeq.TextLength > 0 Then
             Dim ret As Integer
             ret = AskSave()
+            If ret = vbCancel Then Exit Sub
         End If
         Me.Close()
     End Sub
@@ -452,6 +453,7 @@ Partial Public Class MainForm
         ToolBar1.Buttons(3).Enabled = False
         ToolBar1.Buttons(5).Enabled = False
         mnuJobView.Enabled = False
+        TabControl1.SelectedTab = tpInput
         TabControl1.TabPages.Remove(tpResults)
 
         ' Cleared after the controls are reset, so the fresh job starts with no unsaved changes
@@ -567,6 +569,7 @@ Partial Public Class MainForm
             jobCompleted = False
             ToolBar1.Buttons(5).Enabled = False
             mnuJobView.Enabled = False
+            TabControl1.SelectedTab = tpInput
             TabControl1.TabPages.Remove(tpResults)
             EverChanged = False
         End If
@@ -880,6 +883,7 @@ Partial Public Class MainForm
         If addoption <> "" Then post.Append("&OTHER_ADVANCED=" & System.Web.HttpUtility.UrlEncode(addoption))
         post.Append("&")
 
+        TabControl1.SelectedTab = tpInput
         TabControl1.TabPages.Remove(tpResults)
         jobCompleted = False
         sbSubmitted.Text = ""

@@ -693,7 +693,7 @@ Partial Public Class MainForm
             End If
             url = url + "&list_uids=" & id
             ' Starting a URL opens it in the default browser.
-            System.Diagnostics.Process.Start(url)
+            OpenTarget(url)
         End If
     End Sub
 #End Region

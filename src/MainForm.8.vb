@@ -692,7 +692,7 @@ Partial Public Class MainForm
 
     Private Sub mnuHelpSupport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpSupport.Click
 
-        System.Diagnostics.Process.Start(SupportJ)
+        OpenTarget(SupportJ)
 
     End Sub
 
@@ -828,7 +828,7 @@ Partial Public Class MainForm
                     link = link + "&list_uids=" + id
 
                     ' Opens the URL in the default browser.
-                    System.Diagnostics.Process.Start(link)
+                    OpenTarget(link)
 
                 End If
 

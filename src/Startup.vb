@@ -307,4 +307,16 @@ Module Startup
         Return retVal
     End Function
 
+    ''' <summary>
+    ''' Opens an address or a document in its program. Mono's shell execute on Linux gives up before
+    ''' it asks xdg-open, so the same target then goes to xdg-open, with "/" for the "\" of paths.
+    ''' </summary>
+    Public Sub OpenTarget(ByVal target As String)
+        Try
+            Process.Start(target)
+        Catch ex As System.ComponentModel.Win32Exception
+            Process.Start("xdg-open", """" & target.Replace("\", "/") & """")
+        End Try
+    End Sub
+
 End Module

@@ -78,6 +78,11 @@ Public Class InputTests
                    Dim f As BlastStation.MainForm = Jobs.Open()
                    Dim bsj As String = Path.Combine(Ui.JobsDir, "bsj", "saved.bsj")
                    f.tbxSeq.Text = ">q" & vbLf & "MKTAYIAKQRQISFVKSHFSRQLEERLGLIEVQ"
+                   ' Exit answered Cancel keeps the window and the typed job.
+                   Ui.Answer(Ui.Reply(DialogResult.Cancel))
+                   f.mnuFileExit.PerformClick()
+                   Assert.True(f.Visible)
+                   Assert.StartsWith(">q", f.tbxSeq.Text)
                    f.radTblastn_NCBI.Checked = True
                    f.expect = 0.5
                    Ui.Answer(Ui.FileName(bsj))

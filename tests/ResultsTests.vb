@@ -36,7 +36,44 @@ Public Class ResultsTests
                    Assert.False(f.mnuFileExportAll.Enabled)
                    Assert.True(f.mnuJobView.Enabled)
                    Assert.Equal("query 0", QueryShown(f))
+
+                   ' Reopening the job, then a new job, from the results tab while it has the focus.
+                   f.DataGrid1.Focus()
+                   Ui.Answer(Ui.FileName(Path.Combine(Ui.JobsDir, "bsj", "one.bsj")))
+                   f.mnuFileOpenJob.PerformClick()
+                   Assert.True(f.TabControl1.TabPages.Contains(f.tpResults))
+                   f.TabControl1.SelectedTab = f.tpResults
+                   f.DataGrid1.Focus()
+                   f.mnuFileNew.PerformClick()
+                   Assert.False(f.TabControl1.TabPages.Contains(f.tpResults))
+                   Assert.True(f.Visible)
                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HitLinkAndReportOpenThroughXdgOpen()
+        Dim bin As String = Path.Combine(Path.GetTempPath(), "xdg-recorder")
+        Dim record As String = Path.Combine(bin, "opened")
+        Directory.CreateDirectory(bin)
+        File.Delete(record)
+        File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "printf '%s\n' ""$@"" >> """ & record & """" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x """ & Path.Combine(bin, "xdg-open") & """").WaitForExit()
+        Dim oldPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & oldPath)
+        Try
+            Ui.Run(Sub()
+                       Dim f As BlastStation.MainForm = OpenResults("linked", 1, 1)
+                       Dim cell As Drawing.Rectangle = f.DataGrid1.GetCellBounds(0, 0)
+                       Ui.CallPrivate(f.DataGrid1, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + 5, 0))
+                       f.mnuJobView.PerformClick()
+                       Assert.True(Ui.Pump(Function() File.Exists(record) AndAlso File.ReadAllLines(record).Length = 2, 10))
+                       Assert.Equal(New String() {"http://www.ncbi.nlm.nih.gov/entrez/query.fcgi?cmd=Retrieve&db=Nucleotide&dopt=GenBank&list_uids=1001", _
+                                                  Path.Combine(Ui.JobsDir, "bsjdir", "linked", "OUTPUT", "0.html")}, File.ReadAllLines(record))
+                       Assert.True(f.Visible)
+                   End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", oldPath)
+        End Try
     End Sub
 
     <Fact>
