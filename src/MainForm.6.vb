@@ -209,6 +209,11 @@ Partial Public Class MainForm
 
         RemoveRegister()
 
+        ' These are the same folders CreateBSDir makes; the file dialogs start in the bsj folder.
+        ' They are set before a job given on the command line loads its own BSJDIR.
+        default_directory = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\BlastStation Jobs\bsj\"
+        bsjdirDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\BlastStation Jobs\bsjdir\"
+
         ''Command Line arguments ''''''''''''''''''
         Dim arguments As String()
         arguments = Environment.GetCommandLineArgs()
@@ -224,10 +229,6 @@ Partial Public Class MainForm
                 End If
             Next
         End If
-
-        ' These are the same folders CreateBSDir makes; the file dialogs start in the bsj folder.
-        default_directory = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\BlastStation Jobs\bsj\"
-        bsjdirDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\BlastStation Jobs\bsjdir\"
     End Sub
 
     Private Sub CreateBSDir()
@@ -320,9 +321,9 @@ Partial Public Class MainForm
         OpenFileDialog1.RestoreDirectory = True
 
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
-            strFilename = OpenFileDialog1.FileName
+            Dim fastaFilename As String = OpenFileDialog1.FileName
             ''Read FASTA file and set on the screen
-            Dim st As New StreamReader(strFilename)  'default：default UTF-8 
+            Dim st As New StreamReader(fastaFilename)  'default：default UTF-8 
             Dim RES As String = st.ReadToEnd()
             tbxSeq.Text = RES
             st.Close()
@@ -503,7 +504,7 @@ Partial Public Class MainForm
         Dim ret As Boolean = False
 
         Try
-            Dim st As New StreamReader(strFilename)  'default：default UTF-8 
+            Using st As New StreamReader(strFilename)  'default：default UTF-8 
             ' The loop body runs once before the test, so an empty file passes Nothing to
             ' SetParam, which throws. The catch then reports it and the function returns False.
             Dim line As String = st.ReadLine()
@@ -512,7 +513,7 @@ Partial Public Class MainForm
                 SetParam(line)
                 line = st.ReadLine()
             Loop Until line Is Nothing
-            st.Close()
+            End Using
 
             ' The file counts as read only if it set JOBNAME, because OpenFasta builds its path
             ' from that name.
@@ -563,6 +564,8 @@ Partial Public Class MainForm
             Me.Text = jobname & " - BlastStation"
             If SaveJobFiles() = True Then
                 UpdateRecentJob(strFilename)
+                ' The unsaved flag is cleared only when both files were written.
+                EverChanged = False
             End If
             ' The saved copy is written with pending status, so the results view is hidden and the
             ' job is marked not completed.
@@ -571,7 +574,6 @@ Partial Public Class MainForm
             mnuJobView.Enabled = False
             TabControl1.SelectedTab = tpInput
             TabControl1.TabPages.Remove(tpResults)
-            EverChanged = False
         End If
     End Sub
     Private Sub SaveJob()

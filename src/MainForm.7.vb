@@ -412,9 +412,9 @@ Partial Public Class MainForm
         OpenFileDialog1.InitialDirectory = default_directory
         OpenFileDialog1.RestoreDirectory = True
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
-            ' strFilename now holds the FASTA path, the same field OpenIt uses for job files.
-            strFilename = OpenFileDialog1.FileName
-            Dim myStream As New StreamReader(strFilename)
+            ' The FASTA path stays apart from strFilename, the job file that Save writes.
+            Dim fastaFilename As String = OpenFileDialog1.FileName
+            Dim myStream As New StreamReader(fastaFilename)
             Dim strRead As String = myStream.ReadToEnd
             tbxSeq.Text = strRead
             myStream.Close()
@@ -619,8 +619,8 @@ Partial Public Class MainForm
                 Qfrom = hsp(i).Qto
                 Qto = hsp(i).Qfrom
             End If
-            rect = New System.Drawing.Rectangle(10 + Qscale * Qfrom + 150, (i) * 20 + 10 + posY, _
-            Qscale * (Qto - Qfrom), 6)
+            rect = New System.Drawing.Rectangle(10 + Qscale * (Qfrom - 1) + 150, (i) * 20 + 10 + posY, _
+            Qscale * (Qto - Qfrom + 1), 6)
             If rect.Contains(e.X, e.Y) Then
                 CurrentSelection = i
                 ' The first bar under the pointer wins.

@@ -99,7 +99,7 @@ Partial Public Class MainForm
                     sb = New StringBuilder("")
 
                     sb.Append(""""c)
-                    sb.Append(qdef)
+                    sb.Append(Replace(qdef, """", """"""))
                     sb.Append(""""c)
                     sb.Append(","c)
 
@@ -111,7 +111,7 @@ Partial Public Class MainForm
                             sb.Append(""""c)
                         End If
 
-                        sb.Append(r(s))
+                        sb.Append(r(s).ToString().Replace("""", """"""))
 
                         If s.ColumnName = "ID" Or s.ColumnName = "Accession" Or s.ColumnName = "Definition" Then
                             sb.Append(""""c)
@@ -156,14 +156,15 @@ Partial Public Class MainForm
             If (SaveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
 
                 Dim filename As String = SaveFileDialog1.FileName
-                Dim sw As New StreamWriter(filename)
+                Using sw As New StreamWriter(filename)
 
                 Dim numResults As Integer = CountOutput()
 
                 Dim i As Integer
 
                 ' Result files are expected to be numbered 0 to CountOutput() - 1. A missing file
-                ' throws and ends the export through the Catch.
+                ' throws and ends the export through the Catch, which keeps the rows written so
+                ' far.
                 For i = 0 To numResults - 1
 
                     ' This reloads XMLdoc, hsp and the node lists for result i. The header and
@@ -202,7 +203,7 @@ Partial Public Class MainForm
                         sb = New StringBuilder("")
 
                         sb.Append(""""c)
-                        sb.Append(qdef)
+                        sb.Append(Replace(qdef, """", """"""))
                         sb.Append(""""c)
                         sb.Append(","c)
 
@@ -212,7 +213,7 @@ Partial Public Class MainForm
                                 sb.Append(""""c)
                             End If
 
-                            sb.Append(r(s))
+                            sb.Append(r(s).ToString().Replace("""", """"""))
 
                             If s.ColumnName = "ID" Or s.ColumnName = "Accession" Or s.ColumnName = "Definition" Then
                                 sb.Append(""""c)
@@ -228,7 +229,7 @@ Partial Public Class MainForm
 
                 Next
 
-                sw.Close()
+                End Using
 
                 ' Loads result 0 again, so the loaded state does not stay on the last exported
                 ' query.
@@ -237,6 +238,9 @@ Partial Public Class MainForm
             End If
 
         Catch Ex As Exception
+            ' A result that failed to load has emptied XMLdoc; the shown query is loaded again
+            ' before the message box repaints the graph.
+            DisplayResults()
             MsgBox("Failed to export file" + Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10) + Ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
         End Try
 

@@ -152,6 +152,12 @@ Public Class OptionForm_NCBI
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        ' Text that cannot be read as a number keeps the dialog open and writes nothing.
+        If Not IsNumeric(Me.txtExpect.Text) Or (Me.txtSubFrom.Text <> "" And Not IsNumeric(Me.txtSubFrom.Text)) Or (Me.txtSubTo.Text <> "" And Not IsNumeric(Me.txtSubTo.Text)) Then
+            MsgBox("数値を入力してください。", MsgBoxStyle.Exclamation)
+            Me.DialogResult = Windows.Forms.DialogResult.None
+            Exit Sub
+        End If
         If Me.txtSubFrom.Text <> "" Then
             CType(Me.Owner, MainForm).subfrom = CType(Me.txtSubFrom.Text, Integer)
         Else
@@ -163,8 +169,6 @@ Public Class OptionForm_NCBI
             CType(Me.Owner, MainForm).subto = 0
         End If
         CType(Me.Owner, MainForm).limit = CType(Me.cbLimit.SelectedItem, String)
-        ' Text that cannot be read as a number makes CType throw here and in the two range
-        ' conversions above.
         CType(Me.Owner, MainForm).expect = CType(Me.txtExpect.Text, Double)
         CType(Me.Owner, MainForm).wordsize = CType(Me.cbWordsize.SelectedItem, Integer)
         ' With a nucleotide database nothing is selected in cbMatrix or cbGap, so both values are

@@ -149,8 +149,12 @@ Module Startup
         End If
 
         If pID > 0 Then
-            proc = Process.GetProcessById(pID)
-            proc.CloseMainWindow()
+            Try
+                proc = Process.GetProcessById(pID)
+                proc.CloseMainWindow()
+            Catch ex As ArgumentException
+                ' The process has already exited.
+            End Try
         Else
             ' Without a process id the default is to stay hidden; the reminder and registered
             ' branches can still reset this.
@@ -250,6 +254,7 @@ Module Startup
         If objProxyEnable = 1 Then
             sProxyServer = objReg.GetValue("ProxyServer", "0.0.0.0:0")
         End If
+        objReg.Close()
 
         Return (sProxyServer)
     End Function

@@ -377,7 +377,8 @@ Public Class SubmitTask : Inherits Control
     Private Function GetResults(ByVal dataNum As Integer, ByVal RID As String) As Boolean
         Dim str As String
         Dim status As String = "WAITING"
-        Dim m As Match
+        ' Stays empty when the status is UNKNOWN, so no HTML count replaces an XML one.
+        Dim m As Match = Match.Empty
 
         ' A refused query has its reply saved already and nothing to fetch.
         If RID = errString Then Return True
@@ -412,7 +413,7 @@ Public Class SubmitTask : Inherits Control
                 ' download完了
             ElseIf status = "UNKNOWN" Then
                 ' UNKNOWN writes "LOST" to the HTML file and stops polling. The XML is still
-                ' requested below.
+                ' requested below and saved as it comes.
                 Try
                     Dim outputfile As String = Me.jobdir & "\" & Me.jobdir_output & "\" & Convert.ToString(dataNum) & Me.outputext
                     Dim sw As New StreamWriter(outputfile)

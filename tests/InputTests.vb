@@ -47,9 +47,14 @@ Public Class InputTests
         Ui.Run(Sub()
                    Dim f As BlastStation.MainForm = Jobs.Open()
                    f.tbxSeq.Text = ">p" & vbLf & "MKTAYIAKQRQISFVKSHFSRQLEERLGLIEVQ"
+                   Dim rejected As String = ""
                    Ui.Answer(Sub(d)
                                  Dim o As BlastStation.OptionForm_NCBI = CType(d, BlastStation.OptionForm_NCBI)
                                  o.txtSubFrom.Text = "5"
+                                 ' A value that is not a number is refused and nothing is written.
+                                 o.txtExpect.Text = "ten"
+                                 o.btnOK.PerformClick()
+                                 rejected = (o.DialogResult = DialogResult.None) & " " & f.subfrom
                                  o.txtExpect.Text = "0.001"
                                  o.cbWordsize.SelectedItem = "2"
                                  o.cbMatrix.SelectedItem = "PAM30"
@@ -57,8 +62,9 @@ Public Class InputTests
                                  o.cbLimit.SelectedItem = "Homo sapiens [ORGN]"
                                  o.radFilterOFF.Checked = True
                                  o.btnOK.PerformClick()
-                             End Sub)
+                             End Sub, Ui.Reply(DialogResult.OK))
                    f.btnOption_NCBI.PerformClick()
+                   Assert.Equal("True 0", rejected)
                    Assert.Equal(5, f.subfrom)
                    Assert.Equal(0, f.subto)
                    Assert.Equal(0.001, f.expect)
@@ -104,6 +110,22 @@ Public Class InputTests
                    Assert.Equal(0.5, f.expect)
                    Assert.StartsWith(">q", f.tbxSeq.Text)
                    Assert.False(f.EverChangedFlag)
+
+                   ' A FASTA file read into the job is left as it is when the job is saved.
+                   Dim fasta As String = Path.Combine(Ui.JobsDir, "query.fasta")
+                   File.WriteAllText(fasta, ">r" & vbLf & "MKTAYIAKQRQISF" & vbLf)
+                   Ui.Answer(Ui.FileName(fasta))
+                   f.mnuFileOpenFile.PerformClick()
+                   f.mnuFileSave.PerformClick()
+                   Assert.Equal(">r" & vbLf & "MKTAYIAKQRQISF" & vbLf, File.ReadAllText(fasta))
+                   Assert.StartsWith(">r", File.ReadAllText(Path.Combine(Ui.JobsDir, "bsjdir", "saved", "saved.fasta")))
+
+                   ' A Save As that cannot write the FASTA file leaves the job unsaved.
+                   Directory.CreateDirectory(Path.Combine(Ui.JobsDir, "bsjdir", "copy", "copy.fasta"))
+                   f.tbxSeq.Text &= "A"
+                   Ui.Answer(Ui.FileName(Path.Combine(Ui.JobsDir, "bsj", "copy.bsj")), Ui.Reply(DialogResult.OK))
+                   f.mnuFileSaveAs.PerformClick()
+                   Assert.True(f.EverChangedFlag)
                    f.Close()
 
                    ' The list is read back from the registry by the next window.

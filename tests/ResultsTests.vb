@@ -139,6 +139,16 @@ Public Class ResultsTests
                    Assert.Equal(6, lines.Length)
                    Assert.Equal(lines(0), lines(3))
                    Assert.StartsWith("""query 1"",", lines(4))
+
+                   ' A result that cannot be read ends the export; the rows before it are kept and
+                   ' the shown query is drawn again.
+                   Dim part As String = Path.Combine(Ui.JobsDir, "part.csv")
+                   File.Delete(Path.Combine(Ui.JobsDir, "bsjdir", "exported", "XML", "1.xml"))
+                   Ui.Answer(Ui.FileName(part), Ui.Reply(DialogResult.OK))
+                   f.mnuFileExportAll.PerformClick()
+                   Assert.Equal(3, File.ReadAllLines(part).Length)
+                   f.PictureBox2.Refresh()
+                   Assert.Equal("query 0", QueryShown(f))
                End Sub)
     End Sub
 

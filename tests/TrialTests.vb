@@ -17,7 +17,10 @@ Public Class TrialTests
                                  r.txtLicense.Text = "AAAA-BBBB-CCCC"
                                  r.btnOK.PerformClick()
                              End Sub)
-                   BlastStation.Startup.Main(New String() {})
+                   ' Started to close a copy that has already exited.
+                   Dim exited As Process = Process.Start("true")
+                   exited.WaitForExit()
+                   BlastStation.Startup.Main(New String() {"/p" & exited.Id})
                    Assert.StartsWith("30日間の試用期間は終了しました", expiry)
                    Assert.Null(Registry.CurrentUser.OpenSubKey("Software\BraviRa\BlastStation\License"))
                    Assert.False(BlastStation.Startup.BSForm.Visible)
