@@ -152,7 +152,7 @@ Public Class OptionForm_NCBI
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        ' Text that cannot be read as a number keeps the dialog open and writes nothing.
+        ' Text that cannot be read as a number is reported, and nothing is written.
         If Not IsNumeric(Me.txtExpect.Text) Or (Me.txtSubFrom.Text <> "" And Not IsNumeric(Me.txtSubFrom.Text)) Or (Me.txtSubTo.Text <> "" And Not IsNumeric(Me.txtSubTo.Text)) Then
             MsgBox("数値を入力してください。", MsgBoxStyle.Exclamation)
             Me.DialogResult = Windows.Forms.DialogResult.None

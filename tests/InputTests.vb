@@ -47,14 +47,21 @@ Public Class InputTests
         Ui.Run(Sub()
                    Dim f As BlastStation.MainForm = Jobs.Open()
                    f.tbxSeq.Text = ">p" & vbLf & "MKTAYIAKQRQISFVKSHFSRQLEERLGLIEVQ"
-                   Dim rejected As String = ""
+                   ' A value that is not a number is reported and nothing is written.
+                   Dim expect As Double = f.expect
                    Ui.Answer(Sub(d)
                                  Dim o As BlastStation.OptionForm_NCBI = CType(d, BlastStation.OptionForm_NCBI)
                                  o.txtSubFrom.Text = "5"
-                                 ' A value that is not a number is refused and nothing is written.
                                  o.txtExpect.Text = "ten"
                                  o.btnOK.PerformClick()
-                                 rejected = (o.DialogResult = DialogResult.None) & " " & f.subfrom
+                                 o.btnCancel.PerformClick()
+                             End Sub, Ui.Reply(DialogResult.OK))
+                   f.btnOption_NCBI.PerformClick()
+                   Assert.Equal(0, f.subfrom)
+                   Assert.Equal(expect, f.expect)
+                   Ui.Answer(Sub(d)
+                                 Dim o As BlastStation.OptionForm_NCBI = CType(d, BlastStation.OptionForm_NCBI)
+                                 o.txtSubFrom.Text = "5"
                                  o.txtExpect.Text = "0.001"
                                  o.cbWordsize.SelectedItem = "2"
                                  o.cbMatrix.SelectedItem = "PAM30"
@@ -62,9 +69,8 @@ Public Class InputTests
                                  o.cbLimit.SelectedItem = "Homo sapiens [ORGN]"
                                  o.radFilterOFF.Checked = True
                                  o.btnOK.PerformClick()
-                             End Sub, Ui.Reply(DialogResult.OK))
+                             End Sub)
                    f.btnOption_NCBI.PerformClick()
-                   Assert.Equal("True 0", rejected)
                    Assert.Equal(5, f.subfrom)
                    Assert.Equal(0, f.subto)
                    Assert.Equal(0.001, f.expect)
