@@ -65,6 +65,8 @@ Public Class ResultsTests
                        Dim f As BlastStation.MainForm = OpenResults("linked", 1, 1)
                        Dim cell As Drawing.Rectangle = f.DataGrid1.GetCellBounds(0, 0)
                        Ui.CallPrivate(f.DataGrid1, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + 5, 0))
+                       ' Each opener runs on its own; the second starts once the first has written.
+                       Assert.True(Ui.Pump(Function() File.Exists(record) AndAlso File.ReadAllLines(record).Length = 1, 10))
                        f.mnuJobView.PerformClick()
                        Assert.True(Ui.Pump(Function() File.Exists(record) AndAlso File.ReadAllLines(record).Length = 2, 10))
                        Assert.Equal(New String() {"http://www.ncbi.nlm.nih.gov/entrez/query.fcgi?cmd=Retrieve&db=Nucleotide&dopt=GenBank&list_uids=1001", _
