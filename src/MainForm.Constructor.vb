@@ -36,15 +36,15 @@ Partial Public Class MainForm
     Private jobname As String = ""
     Private EverChanged As Boolean = False
     Private bsj_keys() As String = {"jobname", bsjdir_directory, "program", "database", "genetic_code", "from", "to", "limit", "filter", "expect", "word_size", "matrix_name", "gapcosts", "adv_options", "status"}
-    Private _subfrom As Integer = 0
-    Private _subto As Integer = 0
+    Private _subfrom As Integer = default_subfrom
+    Private _subto As Integer = default_subto
     Private _limit As String = default_limit
     Private _expect As Double = default_expect
     Private _wordsize As Integer = default_wordsize_dna
     Private _matrix As String = default_matrix
     Private _gapcosts As String = ""
-    Private _filter As Integer = 1
-    Private _addoption As String = ""
+    Private _filter As Integer = default_filter
+    Private _addoption As String = default_option
 
 #Region " Windows Fomrs Designerによる管理コード "
 

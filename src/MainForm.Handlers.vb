@@ -16,7 +16,7 @@ Partial Public Class MainForm
 
         If btnCancel_NCBI.Enabled = True Then
             If searchThread.IsAlive Then
-                MsgBox(searching_text, 48, program_name)
+                MsgBox(searching_text, MsgBoxStyle.Exclamation, program_name)
                 e.Cancel = True
                 Exit Sub
             End If
@@ -174,15 +174,15 @@ Partial Public Class MainForm
         ' Only blastn uses database type 0 and the DNA word size; the other four programs use
         ' type 1 and word size 3.
         _dbtype = 0
-        _subfrom = 0
-        _subto = 0
+        _subfrom = default_subfrom
+        _subto = default_subto
         _limit = default_limit
         _expect = default_expect
         _wordsize = default_wordsize_dna
         _matrix = default_matrix
         _gapcosts = ""
-        _filter = 1
-        _addoption = ""
+        _filter = default_filter
+        _addoption = default_option
     End Sub
 
     Private Sub radBlastp_NCBI_CheckedChanged(ByVal sender As System.Object, _
@@ -198,15 +198,15 @@ Partial Public Class MainForm
 
         program = "blastp"
         _dbtype = 1
-        _subfrom = 0
-        _subto = 0
+        _subfrom = default_subfrom
+        _subto = default_subto
         _limit = default_limit
         _expect = default_expect
-        _wordsize = 3
+        _wordsize = default_wordsize_p
         _matrix = default_matrix
         _gapcosts = ""
-        _filter = 1
-        _addoption = ""
+        _filter = default_filter
+        _addoption = default_option
     End Sub
 
     Private Sub radBlastx_NCBI_CheckedChanged(ByVal sender As System.Object, _
@@ -225,15 +225,15 @@ Partial Public Class MainForm
 
         program = "blastx"
         _dbtype = 1
-        _subfrom = 0
-        _subto = 0
+        _subfrom = default_subfrom
+        _subto = default_subto
         _limit = default_limit
         _expect = default_expect
-        _wordsize = 3
+        _wordsize = default_wordsize_p
         _matrix = default_matrix
         _gapcosts = ""
-        _filter = 1
-        _addoption = ""
+        _filter = default_filter
+        _addoption = default_option
     End Sub
 
     Private Sub radTblastn_NCBI_CheckedChanged(ByVal sender As System.Object, _
@@ -249,15 +249,15 @@ Partial Public Class MainForm
 
         program = "tblastn"
         _dbtype = 1
-        _subfrom = 0
-        _subto = 0
+        _subfrom = default_subfrom
+        _subto = default_subto
         _limit = default_limit
         _expect = default_expect
-        _wordsize = 3
+        _wordsize = default_wordsize_p
         _matrix = default_matrix
         _gapcosts = ""
-        _filter = 1
-        _addoption = ""
+        _filter = default_filter
+        _addoption = default_option
     End Sub
 
     Private Sub radTblastx_NCBI_CheckedChanged(ByVal sender As System.Object, _
@@ -274,15 +274,15 @@ Partial Public Class MainForm
 
         program = "tblastx"
         _dbtype = 1
-        _subfrom = 0
-        _subto = 0
+        _subfrom = default_subfrom
+        _subto = default_subto
         _limit = default_limit
         _expect = default_expect
-        _wordsize = 3
+        _wordsize = default_wordsize_p
         _matrix = default_matrix
         _gapcosts = ""
-        _filter = 1
-        _addoption = ""
+        _filter = default_filter
+        _addoption = default_option
     End Sub
 
     Private Sub btnOption_NCBI_Click(ByVal sender As System.Object, _
@@ -415,8 +415,7 @@ Partial Public Class MainForm
             ' The FASTA path stays apart from strFilename, the job file that Save writes.
             Dim fastaFilename As String = OpenFileDialog1.FileName
             Dim myStream As New StreamReader(fastaFilename)
-            Dim strRead As String = myStream.ReadToEnd
-            tbxSeq.Text = strRead
+            tbxSeq.Text = myStream.ReadToEnd
             myStream.Close()
             ' TextChanged validates only non-empty text and does not fire if the text is
             ' unchanged, so validation is called here directly.
@@ -472,7 +471,7 @@ Partial Public Class MainForm
         For i = 0 To barColor.Length - 1
             e.Graphics.FillRectangle(barColor(i), _
             QdefW - barColor.Length * colorbarwidth + colorbarwidth * (i + 1), cbarSize.Height, _
-            15, 15)
+            colorbarwidth, colorbarwidth)
             ' Legend labels step by 10 from 20, one per color; with five colors they read 20,
             ' 30, 40, 50, 60.
             e.Graphics.DrawString(Convert.ToString(20 + i * 10), fontTohit, Brushes.Black, _
@@ -483,15 +482,14 @@ Partial Public Class MainForm
         Qscale = (graphW - IDwidth) / Qlen
         Dim textheight As Integer = 0
 
-        ' x = 160 is the 10 px margin plus the 150 px ID column, the same origin used for the
-        ' hit bars.
-        e.Graphics.FillRectangle(Brushes.Black, 160, PictureBox2.Height - posY, Qscale * Qlen, 6)
+        ' The query axis starts after the ID column, the same origin used for the hit bars.
+        e.Graphics.FillRectangle(Brushes.Black, leftmargin + IDwidth, PictureBox2.Height - posY, Qscale * Qlen, linewidth)
         ' draw 1 ,len  of query
         Dim nFont As New Font("Arial", 8)
         Dim nSize As SizeF = e.Graphics.MeasureString("1", nFont)
-        e.Graphics.DrawString("1", nFont, Brushes.Black, 160 - nSize.Width / 2, PictureBox2.Height - posY - nSize.Height)
+        e.Graphics.DrawString("1", nFont, Brushes.Black, leftmargin + IDwidth - nSize.Width / 2, PictureBox2.Height - posY - nSize.Height)
         nSize = e.Graphics.MeasureString(Qlen, nFont)
-        e.Graphics.DrawString(Qlen, nFont, Brushes.Black, 10 + Qscale * Qlen + 150 - nSize.Width / 2, PictureBox2.Height - posY - nSize.Height)
+        e.Graphics.DrawString(Qlen, nFont, Brushes.Black, leftmargin + Qscale * Qlen + IDwidth - nSize.Width / 2, PictureBox2.Height - posY - nSize.Height)
         nFont.Dispose()
     End Sub
 
@@ -538,21 +536,21 @@ Partial Public Class MainForm
                 ' Selection
                 barbrush = Brushes.Navy
                 Qsize = e.Graphics.MeasureString(Qfrom, numF)
-                e.Graphics.DrawString(Qfrom, numF, Brushes.Black, 10 + Qscale * (Qfrom - 1) + 150 - Qsize.Width, i * 20 + 10 + posY - Qsize.Height + 2)
+                e.Graphics.DrawString(Qfrom, numF, Brushes.Black, leftmargin + Qscale * (Qfrom - 1) + IDwidth - Qsize.Width, i * linespace + topmargin + posY - Qsize.Height + 2)
                 Qsize = e.Graphics.MeasureString(Qto, numF)
-                e.Graphics.DrawString(Qto, numF, Brushes.Black, 10 + Qscale * Qto + 150, i * 20 + 10 + posY - Qsize.Height + 2)
+                e.Graphics.DrawString(Qto, numF, Brushes.Black, leftmargin + Qscale * Qto + IDwidth, i * linespace + topmargin + posY - Qsize.Height + 2)
                 Qsize = e.Graphics.MeasureString(Hfrom, numF)
-                e.Graphics.DrawString(Hfrom, numF, Brushes.Black, 10 + Qscale * (Qfrom - 1) + 150 - Qsize.Width, i * 20 + 10 + posY - Qsize.Height + 20 + 2)
+                e.Graphics.DrawString(Hfrom, numF, Brushes.Black, leftmargin + Qscale * (Qfrom - 1) + IDwidth - Qsize.Width, i * linespace + topmargin + posY - Qsize.Height + 20 + 2)
                 Qsize = e.Graphics.MeasureString(Hto, numF)
-                e.Graphics.DrawString(Hto, numF, Brushes.Black, 10 + Qscale * Qto + 150, i * 20 + 10 + posY - Qsize.Height + 20 + 2)
+                e.Graphics.DrawString(Hto, numF, Brushes.Black, leftmargin + Qscale * Qto + IDwidth, i * linespace + topmargin + posY - Qsize.Height + 20 + 2)
             Else
                 barbrush = GetbarColor(hsp(i).identity)
             End If
 
             ' Coordinates are 1-based and inclusive: with Qscale 2, Qfrom 11 and Qto 20, the
             ' bar starts at x = 180 and is 20 px wide. Each HSP gets its own 20 px row.
-            e.Graphics.FillRectangle(barbrush, 10 + Qscale * (Qfrom - 1) + 150, _
-            (i) * 20 + 10 + posY, Qscale * (Qto - Qfrom + 1), 6)
+            e.Graphics.FillRectangle(barbrush, leftmargin + Qscale * (Qfrom - 1) + IDwidth, _
+            i * linespace + topmargin + posY, Qscale * (Qto - Qfrom + 1), linewidth)
 
             ' HSPs of one hit are expected to be consecutive. The ID and the separator line
             ' are drawn only at the first HSP of each hit; lastMatch starts at 0, so the first
@@ -566,21 +564,21 @@ Partial Public Class MainForm
                 ' to the first remaining "|".
                 HSPid = HSPid.Substring(HSPid.IndexOf("|") + 1)
                 HSPid = TrimStr(HSPid, NumText, IDwidth, e)
-                e.Graphics.DrawString(HSPid, NumText, Brushes.Blue, 10, _
-                20 * i + 10)
+                e.Graphics.DrawString(HSPid, NumText, Brushes.Blue, leftmargin, _
+                linespace * i + topmargin)
 
 
                 ' draw lines in paintgraph
-                e.Graphics.DrawLine(Pens.White, 10, i * 20 + 10, 10 + graphW, i * 20 + 10)
+                e.Graphics.DrawLine(Pens.White, leftmargin, i * linespace + topmargin, leftmargin + graphW, i * linespace + topmargin)
             End If
         Next
         'last line
-        e.Graphics.DrawLine(Pens.White, 10, (HSPnumList.Count) * 20 + 10, 10 + graphW, (HSPnumList.Count) * 20 + 10)
+        e.Graphics.DrawLine(Pens.White, leftmargin, HSPnumList.Count * linespace + topmargin, leftmargin + graphW, HSPnumList.Count * linespace + topmargin)
         'first line
-        e.Graphics.DrawLine(Pens.White, 10, 10, 10, HSPnumList.Count * 20 + 10)
+        e.Graphics.DrawLine(Pens.White, leftmargin, topmargin, leftmargin, HSPnumList.Count * linespace + topmargin)
 
-        e.Graphics.DrawLine(Pens.White, 160, 10, 160, HSPnumList.Count * 20 + 10)
-        e.Graphics.DrawLine(Pens.White, 10 + graphW, 10, 10 + graphW, HSPnumList.Count * 20 + 10)
+        e.Graphics.DrawLine(Pens.White, leftmargin + IDwidth, topmargin, leftmargin + IDwidth, HSPnumList.Count * linespace + topmargin)
+        e.Graphics.DrawLine(Pens.White, leftmargin + graphW, topmargin, leftmargin + graphW, HSPnumList.Count * linespace + topmargin)
         numF.Dispose()
         NumText.Dispose()
     End Sub
@@ -619,8 +617,8 @@ Partial Public Class MainForm
                 Qfrom = hsp(i).Qto
                 Qto = hsp(i).Qfrom
             End If
-            rect = New System.Drawing.Rectangle(10 + Qscale * (Qfrom - 1) + 150, (i) * 20 + 10 + posY, _
-            Qscale * (Qto - Qfrom + 1), 6)
+            rect = New System.Drawing.Rectangle(leftmargin + Qscale * (Qfrom - 1) + IDwidth, i * linespace + topmargin + posY, _
+            Qscale * (Qto - Qfrom + 1), linewidth)
             If rect.Contains(e.X, e.Y) Then
                 CurrentSelection = i
                 ' The first bar under the pointer wins.
@@ -634,7 +632,7 @@ Partial Public Class MainForm
                 lastMatch = hsp(i).hitnum
                 ' The link area is the ID column, 18 px tall, at the top of the first row of
                 ' each hit.
-                rect = New System.Drawing.Rectangle(10, (20 * i) + 10, IDwidth, 18)
+                rect = New System.Drawing.Rectangle(leftmargin, linespace * i + topmargin, IDwidth, 18)
                 If rect.Contains(e.X, e.Y) Then
                     ' CurrentLink is the 0-based hit index, which is also the data grid row.
                     CurrentLink = lastMatch - 1
@@ -648,18 +646,18 @@ Partial Public Class MainForm
             PictureBox1.Cursor = Cursors.Hand
         End If
 
-        Dim tmp As String = ""
+        Dim tiptext As String = ""
         If CurrentSelection <> -1 Then
-            tmp = grpBarTip
+            tiptext = grpBarTip
         End If
         If CurrentLink <> -1 Then
             ' Over both a bar and an ID, the link tip wins.
-            tmp = grpLinkTip
+            tiptext = grpLinkTip
         End If
         ' The tooltip is set only when its text changes, not on every mouse move.
-        If grplastTip <> tmp Then
-            ToolTip1.SetToolTip(PictureBox1, tmp)
-            grplastTip = tmp
+        If grplastTip <> tiptext Then
+            ToolTip1.SetToolTip(PictureBox1, tiptext)
+            grplastTip = tiptext
         End If
         ' Repaints on every move so the navy selection follows the pointer.
         PictureBox1.Invalidate()

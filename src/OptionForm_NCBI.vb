@@ -188,14 +188,14 @@ Public Class OptionForm_NCBI
     Private Sub btnDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDefault.Click
         Me.txtSubFrom.Text = ""
         Me.txtSubTo.Text = ""
-        Me.cbLimit.SelectedItem = "All organisms"
+        Me.cbLimit.SelectedItem = MainForm.default_limit
         Dim dbtype As Integer = CType(Me.Owner, MainForm).dbtype
-        Me.txtExpect.Text = CType(10, Double)
+        Me.txtExpect.Text = MainForm.default_expect
         If dbtype = 0 Then
-            Me.cbWordsize.SelectedItem = CType(11, String)
+            Me.cbWordsize.SelectedItem = CStr(MainForm.default_wordsize_dna)
         Else
-            Me.cbWordsize.SelectedItem = CType(3, String)
-            Me.cbMatrix.SelectedItem = "BLOSUM62"
+            Me.cbWordsize.SelectedItem = CStr(MainForm.default_wordsize_p)
+            Me.cbMatrix.SelectedItem = MainForm.default_matrix
             ' Calling Update_cbGap directly also covers the case where BLOSUM62 was already
             ' selected and no change event fires.
             Me.gapcosts = ""
