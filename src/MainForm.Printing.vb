@@ -57,27 +57,27 @@ Partial Public Class MainForm
         Dim pageWidth As Integer = e.MarginBounds.Width
         Dim leftmargin As Integer = e.MarginBounds.Left
         Dim topmargin As Integer = e.MarginBounds.Top
-        Dim graphleftmargin As Integer 'Start of the horizontal scale values
+        Dim graphW As Integer 'Width of the graph
         Dim LineNumperPage As Integer 'Max number of alignment line numbers in one page
 
         ' For the Graph
         Dim lineCounts() As Integer
         Dim lineNumsPer As Integer
-        Dim alignEndStr As StringBuilder
-        Dim PageSected() As String
-        Dim barheight As Integer
-        Dim hitstart As Integer
+        Dim rowStartStr As StringBuilder
+        Dim pageStarts() As String
+        Dim Hto As Integer
+        Dim Hfrom As Integer
 
         Dim rangeSize As SizeF
         Dim tbarstart As Integer, barstart As Integer
-        Dim halfH As Integer, halfQ As Integer
+        Dim Qto As Integer, Qfrom As Integer
 
 
-        graphleftmargin = pageWidth
+        graphW = pageWidth
 
-        ' Each HSP line takes 20 units, and twice QHeight is kept free for the header and query
-        ' line. Example: a height of 900 gives (900 - 120) / 20 = 39 lines.
-        LineNumperPage = CInt(Int((pageHeight - QHeight - QHeight) / 20)) 'Line number per page
+        ' Each HSP line takes printlinespace (20) units, and twice QHeight is kept free for the
+        ' header and query line. Example: a height of 900 gives (900 - 120) / 20 = 39 lines.
+        LineNumperPage = CInt(Int((pageHeight - QHeight - QHeight) / printlinespace)) 'Line number per page
 
         ReDim lineCounts(idList.Count - 1)
         For j = 0 To idList.Count - 1
@@ -101,10 +101,10 @@ Partial Public Class MainForm
         ' hold hits 0-1 and 2-3. A hit with more lines than fit gets its own page and runs past
         ' it.
         lineNumsPer = lineCounts(0)
-        alignEndStr = New StringBuilder("0 ")
+        rowStartStr = New StringBuilder("0 ")
         For j = 1 To idList.Count - 1
             If (lineNumsPer + lineCounts(j)) > LineNumperPage Then
-                alignEndStr.Append(CStr(j) & " ")
+                rowStartStr.Append(CStr(j) & " ")
                 lineNumsPer = lineCounts(j)
             Else
                 lineNumsPer = lineNumsPer + lineCounts(j)
@@ -112,25 +112,25 @@ Partial Public Class MainForm
         Next
 
         ' Longer than the initial "0 " only when at least one page break was added.
-        If alignEndStr.ToString.Length > 2 Then
+        If rowStartStr.ToString.Length > 2 Then
 
             ' Drops the trailing space so Split yields no empty last element, which
             ' Convert.ToInt32 would reject.
-            alignEndStr.Remove(alignEndStr.ToString.Length - 1, 1)
-            PageSected = alignEndStr.ToString.Split(CChar(" "))
+            rowStartStr.Remove(rowStartStr.ToString.Length - 1, 1)
+            pageStarts = rowStartStr.ToString.Split(CChar(" "))
 
-            ReDim Pages(PageSected.Length - 1)
-            For i = 0 To PageSected.Length - 1
-                Pages(i).fromthis = Convert.ToInt32(PageSected(i))
+            ReDim Pages(pageStarts.Length - 1)
+            For i = 0 To pageStarts.Length - 1
+                Pages(i).fromthis = Convert.ToInt32(pageStarts(i))
             Next
             ' Each page ends one hit before the next page starts, and the last page ends at the
             ' last hit.
-            Pages(PageSected.Length - 1).tothis = idList.Count - 1
-            For i = 0 To PageSected.Length - 2
+            Pages(pageStarts.Length - 1).tothis = idList.Count - 1
+            For i = 0 To pageStarts.Length - 2
                 Pages(i).tothis = Pages(i + 1).fromthis - 1
             Next
 
-            gNumPagesRow = PageSected.Length
+            gNumPagesRow = pageStarts.Length
 
         Else
             Pages(0).fromthis = 0
@@ -145,7 +145,7 @@ Partial Public Class MainForm
 
         'Add color bar
 
-        barstart = CInt(graphleftmargin + leftmargin / 2 - 50)
+        barstart = CInt(graphW + leftmargin / 2 - 50)
         tbarstart = 10 'margin of down side of the circled bar 
 
         font = New Font("Arial", 6)
@@ -157,7 +157,7 @@ Partial Public Class MainForm
         ' Boxes are laid out so the last one lands at barstart. Labels assume one brush per 10
         ' points starting at 20, so 8 brushes are labelled 20 to 90.
         For i = 0 To barColor.Length - 1
-            e.Graphics.FillRectangle(barColor(i), barstart - barColor.Length * colorbarwidth + colorbarwidth * (i + 1), rangeSize.Height + topmargin, 15, 15)
+            e.Graphics.FillRectangle(barColor(i), barstart - barColor.Length * colorbarwidth + colorbarwidth * (i + 1), rangeSize.Height + topmargin, colorbarwidth, colorbarwidth)
             e.Graphics.DrawString(Convert.ToString(20 + (i) * 10), font, Brushes.Black, barstart - barColor.Length * colorbarwidth + colorbarwidth * (i + 1), 15 + rangeSize.Height + topmargin)
         Next
 
@@ -165,7 +165,7 @@ Partial Public Class MainForm
 
         ' Page units per query residue across the width left after the ID column and right margin.
         ' Example: width 700 and Qlen 500 give (700 - 150 - 50) / 500 = 1.0.
-        Dim scale As Single = CSng((graphleftmargin - IDwidth - printrightmargin) / Qlen)
+        Dim scale As Single = CSng((graphW - IDwidth - printrightmargin) / Qlen)
 
         'Draw the query line
         e.Graphics.FillRectangle(Brushes.Black, leftmargin + IDwidth, QHeight - tbarstart + topmargin, scale * Qlen, 6)
@@ -176,9 +176,7 @@ Partial Public Class MainForm
         e.Graphics.DrawString("1", rangefont, Brushes.Black, leftmargin + IDwidth - rangeSize.Width / 2, QHeight - tbarstart - rangeSize.Height + topmargin)
 
         rangeSize = e.Graphics.MeasureString(CStr(Qlen), rangefont)
-        ' The literal 150 here and in the bar drawing below equals IDwidth. Change them together
-        ' or the bars shift against the query line.
-        e.Graphics.DrawString(CStr(Qlen), rangefont, Brushes.Black, leftmargin + scale * Qlen + 150 - rangeSize.Width / 2, QHeight - tbarstart - rangeSize.Height + topmargin)
+        e.Graphics.DrawString(CStr(Qlen), rangefont, Brushes.Black, leftmargin + scale * Qlen + IDwidth - rangeSize.Width / 2, QHeight - tbarstart - rangeSize.Height + topmargin)
 
         'Draw alignments
         If e.PageSettings.PrinterSettings.PrintRange = PrintRange.SomePages Then
@@ -209,9 +207,9 @@ Partial Public Class MainForm
             LineAlignID = LineAlignID.Substring(LineAlignID.IndexOf("|") + 1)
             LineAlignID = PrintTrimStr(LineAlignID, font, IDwidth, e)
 
-            e.Graphics.DrawLine(Pens.Black, leftmargin + 0, 20 * k + topmargin + QHeight, leftmargin + pageWidth - printrightmargin, 20 * k + topmargin + QHeight)
+            e.Graphics.DrawLine(Pens.Black, leftmargin + 0, printlinespace * k + topmargin + QHeight, leftmargin + pageWidth - printrightmargin, printlinespace * k + topmargin + QHeight)
 
-            e.Graphics.DrawString(LineAlignID, font, Brushes.Black, leftmargin + 0, 20 * k + topmargin + QHeight)
+            e.Graphics.DrawString(LineAlignID, font, Brushes.Black, leftmargin + 0, printlinespace * k + topmargin + QHeight)
 
             ' Draws one line per HSP of this hit, so k counts lines across the whole page, 20
             ' units apart.
@@ -221,42 +219,42 @@ Partial Public Class MainForm
                 ' Coordinates are ordered low to high because reverse-strand HSPs have from
                 ' greater than to. The bar width below would otherwise be negative.
                 If hsp(l).Qfrom < hsp(l).Qto Then
-                    halfQ = hsp(l).Qfrom
-                    halfH = CInt(hsp(l).Qto)
+                    Qfrom = hsp(l).Qfrom
+                    Qto = hsp(l).Qto
                 Else
-                    halfQ = hsp(l).Qto
-                    halfH = CInt(hsp(l).Qfrom)
+                    Qfrom = hsp(l).Qto
+                    Qto = hsp(l).Qfrom
                 End If
 
                 If hsp(l).Hfrom < hsp(l).Hto Then
-                    hitstart = hsp(l).Hfrom
-                    barheight = hsp(l).Hto
+                    Hfrom = hsp(l).Hfrom
+                    Hto = hsp(l).Hto
                 Else
-                    hitstart = hsp(l).Hto
-                    barheight = hsp(l).Hfrom
+                    Hfrom = hsp(l).Hto
+                    Hto = hsp(l).Hfrom
                 End If
 
                 'Draw hit-areas range number
 
-                rangeSize = e.Graphics.MeasureString(CStr(halfQ), rangefont)
+                rangeSize = e.Graphics.MeasureString(CStr(Qfrom), rangefont)
                 ' Query coordinates go above the bar and hit coordinates below it. Start numbers
                 ' are right-aligned to the bar's left end and end numbers start at its right end.
-                e.Graphics.DrawString(CStr(halfQ), rangefont, Brushes.Black, leftmargin + scale * halfQ + 150 - rangeSize.Width, k * 20 - 2 + topmargin + tbarstart - rangeSize.Height / 2 + QHeight)
+                e.Graphics.DrawString(CStr(Qfrom), rangefont, Brushes.Black, leftmargin + scale * Qfrom + IDwidth - rangeSize.Width, k * printlinespace - 2 + topmargin + tbarstart - rangeSize.Height / 2 + QHeight)
 
-                rangeSize = e.Graphics.MeasureString(CStr(halfH), rangefont)
-                e.Graphics.DrawString(CStr(halfH), rangefont, Brushes.Black, leftmargin + scale * halfH + 150, k * 20 - 2 + topmargin + tbarstart - rangeSize.Height / 2 + QHeight)
+                rangeSize = e.Graphics.MeasureString(CStr(Qto), rangefont)
+                e.Graphics.DrawString(CStr(Qto), rangefont, Brushes.Black, leftmargin + scale * Qto + IDwidth, k * printlinespace - 2 + topmargin + tbarstart - rangeSize.Height / 2 + QHeight)
 
-                rangeSize = e.Graphics.MeasureString(CStr(hitstart), rangefont)
-                e.Graphics.DrawString(CStr(hitstart), rangefont, Brushes.Black, leftmargin + scale * halfQ + 150 - rangeSize.Width, k * 20 - 1 - 4 + topmargin + tbarstart + rangeSize.Height / 2 + QHeight)
+                rangeSize = e.Graphics.MeasureString(CStr(Hfrom), rangefont)
+                e.Graphics.DrawString(CStr(Hfrom), rangefont, Brushes.Black, leftmargin + scale * Qfrom + IDwidth - rangeSize.Width, k * printlinespace - 1 - 4 + topmargin + tbarstart + rangeSize.Height / 2 + QHeight)
 
-                rangeSize = e.Graphics.MeasureString(CStr(barheight), rangefont)
-                e.Graphics.DrawString(CStr(barheight), rangefont, Brushes.Black, leftmargin + scale * halfH + 150, k * 20 - 1 - 4 + topmargin + tbarstart + rangeSize.Height / 2 + QHeight)
+                rangeSize = e.Graphics.MeasureString(CStr(Hto), rangefont)
+                e.Graphics.DrawString(CStr(Hto), rangefont, Brushes.Black, leftmargin + scale * Qto + IDwidth, k * printlinespace - 1 - 4 + topmargin + tbarstart + rangeSize.Height / 2 + QHeight)
 
 
                 Dim color As Brush
-                color = CType(GetbarColor(hsp(l).identity), Brush)
+                color = GetbarColor(hsp(l).identity)
 
-                e.Graphics.FillRectangle(color, leftmargin + scale * halfQ + 150, k * 20 + topmargin + tbarstart + QHeight, scale * (halfH - halfQ), 4)
+                e.Graphics.FillRectangle(color, leftmargin + scale * Qfrom + IDwidth, k * printlinespace + topmargin + tbarstart + QHeight, scale * (Qto - Qfrom), printlinewidth)
 
                 l += 1
                 k += 1
@@ -265,7 +263,7 @@ Partial Public Class MainForm
         Next
 
         ' Closing rule under the last drawn line.
-        e.Graphics.DrawLine(Pens.Black, leftmargin + 0, 20 * k + topmargin + QHeight, leftmargin + pageWidth - printrightmargin, 20 * k + topmargin + QHeight)
+        e.Graphics.DrawLine(Pens.Black, leftmargin + 0, printlinespace * k + topmargin + QHeight, leftmargin + pageWidth - printrightmargin, printlinespace * k + topmargin + QHeight)
 
         font.Dispose()
         rangefont.Dispose()
@@ -353,8 +351,8 @@ Partial Public Class MainForm
         Dim ty As Integer
 
 
-        Dim ColliePages, alignEndStr As StringBuilder
-        Dim PageSected(), alignEndStrPer() As String
+        Dim colStartStr, rowStartStr As StringBuilder
+        Dim pageStarts(), rowStarts() As String
 
         font = New Font(tableFontface, tableFontsize)
         fs = font.Height
@@ -392,53 +390,53 @@ Partial Public Class MainForm
         ' Greedy split of columns into bands that fit pageWidth. Example: widths 300, 250, 200,
         ' 400 with width 700 give "0 2", so the bands are columns 0-1 and 2-3. A column wider than
         ' the page gets its own band and is clipped.
-        ColliePages = New StringBuilder("0 ")
+        colStartStr = New StringBuilder("0 ")
         colSizeL = colSizes(0)
         For i = 1 To columns - 1
             If (colSizeL + colSizes(i)) > pageWidth Then
-                ColliePages.Append(CStr(i) & " ")
+                colStartStr.Append(CStr(i) & " ")
                 colSizeL = colSizes(i)
             Else
                 colSizeL = (colSizeL + colSizes(i))
             End If
         Next
-        ColliePages.Remove(ColliePages.ToString.Length - 1, 1)
-        PageSected = ColliePages.ToString.Split(CChar(" "))
+        colStartStr.Remove(colStartStr.ToString.Length - 1, 1)
+        pageStarts = colStartStr.ToString.Split(CChar(" "))
 
-        ReDim PagesCol(PageSected.Length - 1)
-        For i = 0 To PageSected.Length - 1
-            PagesCol(i).fromthis = Convert.ToInt32(PageSected(i))
+        ReDim PagesCol(pageStarts.Length - 1)
+        For i = 0 To pageStarts.Length - 1
+            PagesCol(i).fromthis = Convert.ToInt32(pageStarts(i))
         Next
-        PagesCol(PageSected.Length - 1).tothis = columns - 1
-        For i = 0 To PageSected.Length - 2
+        PagesCol(pageStarts.Length - 1).tothis = columns - 1
+        For i = 0 To pageStarts.Length - 2
             PagesCol(i).tothis = PagesCol(i + 1).fromthis - 1
         Next
 
-        NumPagesCol = PageSected.Length
+        NumPagesCol = pageStarts.Length
 
-        alignEndStr = New StringBuilder("0 ")
+        rowStartStr = New StringBuilder("0 ")
         ' Example: 120 rows at 55 per page give Int(119 / 55) + 1 = 3 pages starting at rows 0, 55
         ' and 110. With 0 rows the result is 0, and the single range 0 to -1 draws no rows.
         rowPageCount = CInt(Int((rows - 1) / rowsPer) + 1)
         For i = 1 To rowPageCount - 1
-            alignEndStr.Append(CStr(rowsPer * i) & " ")
+            rowStartStr.Append(CStr(rowsPer * i) & " ")
         Next
 
         If rowPageCount > 1 Then
 
-            alignEndStr.Remove(alignEndStr.ToString.Length - 1, 1)
-            alignEndStrPer = alignEndStr.ToString.Split(CChar(" "))
+            rowStartStr.Remove(rowStartStr.ToString.Length - 1, 1)
+            rowStarts = rowStartStr.ToString.Split(CChar(" "))
 
-            ReDim PagesRow(alignEndStrPer.Length - 1)
-            For i = 0 To alignEndStrPer.Length - 1
-                PagesRow(i).fromthis = Convert.ToInt32(alignEndStrPer(i))
+            ReDim PagesRow(rowStarts.Length - 1)
+            For i = 0 To rowStarts.Length - 1
+                PagesRow(i).fromthis = Convert.ToInt32(rowStarts(i))
             Next
-            PagesRow(alignEndStrPer.Length - 1).tothis = rows - 1
-            For i = 0 To alignEndStrPer.Length - 2
+            PagesRow(rowStarts.Length - 1).tothis = rows - 1
+            For i = 0 To rowStarts.Length - 2
                 PagesRow(i).tothis = PagesRow(i + 1).fromthis - 1
             Next
 
-            NumPagesRow = alignEndStrPer.Length
+            NumPagesRow = rowStarts.Length
 
         Else
             PagesRow(0).fromthis = 0
@@ -518,8 +516,8 @@ Partial Public Class MainForm
         'For the Grapg
         Dim lineCounts() As Integer
         Dim lineNumsPer As Integer
-        Dim ColliePages, alignEndStr As StringBuilder
-        Dim PageSected(), alignEndStrPer() As String
+        Dim colStartStr, rowStartStr As StringBuilder
+        Dim pageStarts(), rowStarts() As String
         Dim LineNumperPage As Integer
 
         ' For the table
@@ -537,7 +535,7 @@ Partial Public Class MainForm
 
         ' Bar graph part
 
-        LineNumperPage = CInt(Int((pageHeight - QHeight - QHeight) / 20)) 'Line number per page
+        LineNumperPage = CInt(Int((pageHeight - QHeight - QHeight) / printlinespace)) 'Line number per page
 
         ReDim lineCounts(idList.Count - 1)
         For j = 0 To idList.Count - 1
@@ -555,20 +553,20 @@ Partial Public Class MainForm
         Next
 
         lineNumsPer = lineCounts(0)
-        alignEndStr = New StringBuilder("0 ")
+        rowStartStr = New StringBuilder("0 ")
         For i = 1 To idList.Count - 1
             If (lineNumsPer + lineCounts(i)) > LineNumperPage Then
-                alignEndStr.Append(CStr(i) & " ")
+                rowStartStr.Append(CStr(i) & " ")
                 lineNumsPer = lineCounts(i)
             Else
                 lineNumsPer = lineNumsPer + lineCounts(i)
             End If
         Next
 
-        If alignEndStr.ToString.Length > 2 Then
-            alignEndStr.Remove(alignEndStr.ToString.Length - 1, 1)
-            PageSected = alignEndStr.ToString.Split(CChar(" "))
-            gNumPagesRow = PageSected.Length
+        If rowStartStr.ToString.Length > 2 Then
+            rowStartStr.Remove(rowStartStr.ToString.Length - 1, 1)
+            pageStarts = rowStartStr.ToString.Split(CChar(" "))
+            gNumPagesRow = pageStarts.Length
         Else
             gNumPagesRow = 1
         End If
@@ -596,41 +594,41 @@ Partial Public Class MainForm
             Next
         Next
 
-        ColliePages = New StringBuilder("0 ")
+        colStartStr = New StringBuilder("0 ")
         colSizeL = colSizes(0)
 
         For i = 1 To columns - 1
             If colSizeL + colSizes(i) > pageWidth Then
-                ColliePages.Append(CStr(i) & " ")
+                colStartStr.Append(CStr(i) & " ")
                 colSizeL = colSizes(i)
             Else
                 colSizeL = colSizeL + colSizes(i)
             End If
         Next
-        ColliePages.Remove(ColliePages.ToString.Length - 1, 1)
-        PageSected = ColliePages.ToString.Split(CChar(" "))
+        colStartStr.Remove(colStartStr.ToString.Length - 1, 1)
+        pageStarts = colStartStr.ToString.Split(CChar(" "))
 
-        ReDim PagesCol(PageSected.Length - 1)
-        For i = 0 To PageSected.Length - 1
-            PagesCol(i).fromthis = Convert.ToInt32(PageSected(i))
+        ReDim PagesCol(pageStarts.Length - 1)
+        For i = 0 To pageStarts.Length - 1
+            PagesCol(i).fromthis = Convert.ToInt32(pageStarts(i))
         Next
-        PagesCol(PageSected.Length - 1).tothis = columns - 1
-        For i = 0 To PageSected.Length - 2
+        PagesCol(pageStarts.Length - 1).tothis = columns - 1
+        For i = 0 To pageStarts.Length - 2
             PagesCol(i).tothis = PagesCol(i + 1).fromthis - 1
         Next
 
-        NumPagesCol = PageSected.Length
+        NumPagesCol = pageStarts.Length
 
-        alignEndStr = New StringBuilder("0 ")
+        rowStartStr = New StringBuilder("0 ")
         rowPageCount = CInt(Int((rows - 1) / rowsPer) + 1)
         For i = 1 To rowPageCount - 1
-            alignEndStr.Append(CStr(rowsPer * i) & " ")
+            rowStartStr.Append(CStr(rowsPer * i) & " ")
         Next
 
         If rowPageCount > 1 Then
-            alignEndStr.Remove(alignEndStr.ToString.Length - 1, 1)
-            alignEndStrPer = alignEndStr.ToString.Split(CChar(" "))
-            NumPagesRow = alignEndStrPer.Length
+            rowStartStr.Remove(rowStartStr.ToString.Length - 1, 1)
+            rowStarts = rowStartStr.ToString.Split(CChar(" "))
+            NumPagesRow = rowStarts.Length
         Else
             NumPagesRow = 1
         End If
@@ -648,8 +646,8 @@ Partial Public Class MainForm
         sb = New StringBuilder(str)
 
         ' Fitting text is returned unchanged. Otherwise characters are dropped from the end until
-        ' it measures at most 150 units.
-        Do While (sz.Width > (150))
+        ' it measures at most w units.
+        Do While (sz.Width > w)
             sb.Remove(sb.Length - 1, 1)
             sz = e.Graphics.MeasureString(sb.ToString, fnt)
         Loop
@@ -666,8 +664,8 @@ Partial Public Class MainForm
         sb = New StringBuilder(str)
 
         ' Fitting text is returned unchanged. Otherwise characters are dropped from the end until
-        ' it measures at most 150 units, with no ellipsis added.
-        Do While (sz.Width > (150))
+        ' it measures at most w units, with no ellipsis added.
+        Do While (sz.Width > w)
             sb.Remove(sb.Length - 1, 1)
             sz = e.Graphics.MeasureString(sb.ToString, fnt)
         Loop
