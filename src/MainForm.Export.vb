@@ -88,11 +88,11 @@ Partial Public Class MainForm
                 Dim q As XmlNodeList = RootElement.GetElementsByTagName(XML_qdeftag)
 
                 Dim qdef As String
-                Dim qerynode As XmlNode
+                Dim queryNode As XmlNode
                 ' The last query-def found is used. If there is none, qdef stays Nothing and an
                 ' empty quoted field is written.
-                For Each qerynode In q
-                    qdef = qerynode.InnerText
+                For Each queryNode In q
+                    qdef = queryNode.InnerText
                 Next
 
                 For Each r In alignTable.Rows
@@ -131,7 +131,7 @@ Partial Public Class MainForm
             End If
 
         Catch Ex As Exception
-            MsgBox("Failed to export file" + Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10) + Ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
+            MsgBox("Failed to export file" & vbCrLf & Ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
         End Try
 
     End Sub
@@ -194,9 +194,9 @@ Partial Public Class MainForm
                     Dim q As XmlNodeList = RootElement.GetElementsByTagName(XML_qdeftag)
 
                     Dim qdef As String
-                    Dim qerynode As XmlNode
-                    For Each qerynode In q
-                        qdef = qerynode.InnerText
+                    Dim queryNode As XmlNode
+                    For Each queryNode In q
+                        qdef = queryNode.InnerText
                     Next
 
                     For Each r In alignTable.Rows
@@ -241,7 +241,7 @@ Partial Public Class MainForm
             ' A result that failed to load has emptied XMLdoc; the shown query is loaded again
             ' before the message box repaints the graph.
             DisplayResults()
-            MsgBox("Failed to export file" + Microsoft.VisualBasic.Chr(13) + Microsoft.VisualBasic.Chr(10) + Ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
+            MsgBox("Failed to export file" & vbCrLf & Ex.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
         End Try
 
     End Sub

@@ -197,7 +197,7 @@ Partial Public Class MainForm
 #End Region
 
 #Region " アプリケーションの設定に関するイベント "
-    Private Sub ParentForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The named mutex is created here without being acquired.
         _mutex = New Mutex(False, mutexAppName)
         CreateBSDir()
@@ -238,13 +238,13 @@ Partial Public Class MainForm
         Dim bsjdir_Dir As String = Mydoc_Dir + "\bsjdir"
         Try
             If Not Directory.Exists(Mydoc_Dir) Then
-                Dim dinfo As DirectoryInfo = Directory.CreateDirectory(Mydoc_Dir)
+                Directory.CreateDirectory(Mydoc_Dir)
             End If
             If Not Directory.Exists(bsj_Dir) Then
-                Dim dinfo As DirectoryInfo = Directory.CreateDirectory(bsj_Dir)
+                Directory.CreateDirectory(bsj_Dir)
             End If
             If Not Directory.Exists(bsjdir_Dir) Then
-                Dim dinfo As DirectoryInfo = Directory.CreateDirectory(bsjdir_Dir)
+                Directory.CreateDirectory(bsjdir_Dir)
             End If
         Catch ex As Exception
             MsgBox("Failed to Create BlastStation Job Directories" & vbCrLf & ex.Message)
@@ -324,8 +324,7 @@ Partial Public Class MainForm
             Dim fastaFilename As String = OpenFileDialog1.FileName
             ''Read FASTA file and set on the screen
             Dim st As New StreamReader(fastaFilename)  'default：default UTF-8 
-            Dim RES As String = st.ReadToEnd()
-            tbxSeq.Text = RES
+            tbxSeq.Text = st.ReadToEnd()
             st.Close()
 
             ''change searchsite option, fasta format, except for character changes 
@@ -532,8 +531,7 @@ Partial Public Class MainForm
         Dim fastaname As String = bsjdirDirectory & jobname & "\" & jobname & fastaext
         Try
             Dim st As New StreamReader(fastaname)
-            Dim RES As String = st.ReadToEnd()
-            tbxSeq.Text = RES
+            tbxSeq.Text = st.ReadToEnd()
             st.Close()
 
             ''change searchsite option, fasta format, except for character changes 
@@ -775,7 +773,6 @@ Partial Public Class MainForm
     End Function
 
     Private Function CreateJobDir() As Boolean
-        Dim dinfo As DirectoryInfo
         ' Each job gets a folder <bsjdir><job> containing OUTPUT, XML and RID subfolders.
         Dim job_dir As String = bsjdirDirectory & jobname
         Dim OUTPUT_dir As String = job_dir & "\OUTPUT"
@@ -783,16 +780,16 @@ Partial Public Class MainForm
         Dim RID_dir As String = job_dir & "\RID"
         Try
             If Not Directory.Exists(job_dir) Then
-                dinfo = Directory.CreateDirectory(job_dir)
+                Directory.CreateDirectory(job_dir)
             End If
             If Not Directory.Exists(OUTPUT_dir) Then
-                dinfo = Directory.CreateDirectory(OUTPUT_dir)
+                Directory.CreateDirectory(OUTPUT_dir)
             End If
             If Not Directory.Exists(XML_dir) Then
-                dinfo = Directory.CreateDirectory(XML_dir)
+                Directory.CreateDirectory(XML_dir)
             End If
             If Not Directory.Exists(RID_dir) Then
-                dinfo = Directory.CreateDirectory(RID_dir)
+                Directory.CreateDirectory(RID_dir)
             End If
             Return True
         Catch ex As Exception

@@ -9,10 +9,6 @@ Imports System.Windows.Forms.DataGrid
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-#End Region
-
 #Region " Results view "
     ''' <summary>
     ''' The results tab shows one query at a time: trackbarBegin is the offset of the page of 20

@@ -1,10 +1,6 @@
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-#End Region
-
 #Region " Status bar "
     ''' <summary>
     ''' Raised by Task.UpdateSB on the search thread. which 0: query num submitted, 1: result num

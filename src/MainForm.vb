@@ -319,10 +319,6 @@ Partial Public Class MainForm
     Private alignTable As DataTable
     Private num_output As Integer
 
-    'Trackbar Beginning Value
-
-    'List of recent opened job directories
-
     'Graphic parameter
     Private grplastTip As String
 
@@ -355,10 +351,6 @@ Partial Public Class MainForm
 
 #End Region
 
-#Region " Procedures to manipulate the registry "
-
-#End Region
-
 #Region "Properties"
 
     ''' <summary>
@@ -377,9 +369,6 @@ Partial Public Class MainForm
     Private _fastaFontface, _graphFontface, _tableFontface As String
     Private _fastaFontsize, _graphFontsize, _tableFontsize As Integer
 
-#End Region
-
-#Region "NCBI Parameters"
 #End Region
 
 End Class

@@ -46,7 +46,7 @@ Public Class SubmitTask : Inherits Control
         Dim ch As Integer
         Dim pushflag As Boolean
         Dim i As Integer
-        Dim tmp As Object
+        Dim lineNum As Integer
         Dim ans As MsgBoxResult
 
         Dim descline_str As String
@@ -63,7 +63,7 @@ Public Class SubmitTask : Inherits Control
 
         ' There is one query per gap between consecutive entries, so "0 3 6" gives two queries.
         ReDim querySeq(descline_str_array.Length - 2)
-        tmp = 0
+        lineNum = 0
         ch = 0
         pushflag = False
 
@@ -77,7 +77,7 @@ Public Class SubmitTask : Inherits Control
 
         Do
             '           配列 loc(y) はディスクリプションラインの場所の数値が入っている
-            If Not pushflag And tmp >= loc(ch) Then
+            If Not pushflag And lineNum >= loc(ch) Then
                 pushflag = True
             End If
 
@@ -88,7 +88,7 @@ Public Class SubmitTask : Inherits Control
                 sb.Append(str)
             End If
 
-            If pushflag = True And tmp >= (loc(ch + 1) - 1) Then
+            If pushflag = True And lineNum >= (loc(ch + 1) - 1) Then
                 '       stringbuilder から生成した文字列を querySeq(ch) に格納
                 querySeq(ch) = sb.ToString
                 '       stringbuilder を空にする
@@ -103,7 +103,7 @@ Public Class SubmitTask : Inherits Control
 
 
             str = sr.ReadLine
-            tmp += 1
+            lineNum += 1
         Loop While str IsNot Nothing
 
         sr.Close()
